@@ -46,7 +46,7 @@ Public Class Form1
         DwmExtendFrameIntoClientArea(Handle, x)
         ' This box has no designer image, so it gets its first image here. The file must exist
         ' next to the executable.
-        PictureBox6.Image = New Bitmap(Application.StartupPath & "\menu_image\IML1.png")
+        PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML1.png")
         If readValue = 1 Then
             Me.ToolTip1.IsBalloon = False
         End If
@@ -109,10 +109,10 @@ Public Class Form1
     ''' changes look after the first hover.
     ''' </summary>
     Private Sub PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
-        PictureBox1.Image = New Bitmap(Application.StartupPath & "\menu_image\IL1.png")
+        PictureBox1.Image = New Bitmap(Application.StartupPath & "/menu_image/IL1.png")
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
-        PictureBox1.Image = New Bitmap(Application.StartupPath & "\menu_image\IM1.png")
+        PictureBox1.Image = New Bitmap(Application.StartupPath & "/menu_image/IM1.png")
     End Sub
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
         Try
@@ -122,10 +122,10 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
-        PictureBox2.Image = New Bitmap(Application.StartupPath & "\menu_image\IL2.png")
+        PictureBox2.Image = New Bitmap(Application.StartupPath & "/menu_image/IL2.png")
     End Sub
     Private Sub PictureBox2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseMove
-        PictureBox2.Image = New Bitmap(Application.StartupPath & "\menu_image\IM2.png")
+        PictureBox2.Image = New Bitmap(Application.StartupPath & "/menu_image/IM2.png")
     End Sub
     Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
         Try
@@ -136,10 +136,10 @@ Public Class Form1
     End Sub
 
     Private Sub PictureBox3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox3.MouseLeave
-        PictureBox3.Image = New Bitmap(Application.StartupPath & "\menu_image\IL5.png")
+        PictureBox3.Image = New Bitmap(Application.StartupPath & "/menu_image/IL5.png")
     End Sub
     Private Sub PictureBox3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox3.MouseMove
-        PictureBox3.Image = New Bitmap(Application.StartupPath & "\menu_image\IM5.png")
+        PictureBox3.Image = New Bitmap(Application.StartupPath & "/menu_image/IM5.png")
     End Sub
 
     Private Sub PictureBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox4.Click
@@ -150,10 +150,10 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox4.MouseLeave
-        PictureBox4.Image = New Bitmap(Application.StartupPath & "\menu_image\IL3.png")
+        PictureBox4.Image = New Bitmap(Application.StartupPath & "/menu_image/IL3.png")
     End Sub
     Private Sub PictureBox4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox4.MouseMove
-        PictureBox4.Image = New Bitmap(Application.StartupPath & "\menu_image\IM3.png")
+        PictureBox4.Image = New Bitmap(Application.StartupPath & "/menu_image/IM3.png")
     End Sub
 
     Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
@@ -164,10 +164,10 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
-        PictureBox5.Image = New Bitmap(Application.StartupPath & "\menu_image\IL4.png")
+        PictureBox5.Image = New Bitmap(Application.StartupPath & "/menu_image/IL4.png")
     End Sub
     Private Sub PictureBox5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseMove
-        PictureBox5.Image = New Bitmap(Application.StartupPath & "\menu_image\IM4.png")
+        PictureBox5.Image = New Bitmap(Application.StartupPath & "/menu_image/IM4.png")
     End Sub
     
     Private Sub PictureBox6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
@@ -179,10 +179,10 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseLeave
-        PictureBox6.Image = New Bitmap(Application.StartupPath & "\menu_image\IML1.png")
+        PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML1.png")
     End Sub
     Private Sub PictureBox6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseMove
-        PictureBox6.Image = New Bitmap(Application.StartupPath & "\menu_image\IML.png")
+        PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML.png")
     End Sub
 
     Private Sub ВыходToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ВыходToolStripMenuItem.Click
