@@ -28,11 +28,12 @@ Public Class Form1
     End Sub
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The tray icon is shown before hiding so there is always a way to bring the window back.
-        ' e.Cancel keeps the form and the process alive.
+        ' ShowInTaskbar is set before Hide, since setting it recreates the window and would show it
+        ' again. e.Cancel keeps the form and the process alive.
         If closedd = 0 Then
             NotifyIcon1.Visible = True
-            Me.Hide()
             Me.ShowInTaskbar = False
+            Me.Hide()
             e.Cancel = True
         End If
     End Sub
@@ -186,8 +187,10 @@ Public Class Form1
     End Sub
 
     Private Sub ВыходToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ВыходToolStripMenuItem.Click
-        ' Must be set before Close, or FormClosing cancels the close.
+        ' Must be set before Close, or FormClosing cancels the close. The tray icon is taken away
+        ' first, so that the program can end.
         closedd = 1
+        NotifyIcon1.Visible = False
         Me.Close()
     End Sub
 

@@ -20,6 +20,12 @@ Friend Module Ui
         Application.DoEvents()
     End Sub
 
+    ' Whether the form's X window is on screen, as Mono records it: Form.Visible misses a window that is
+    ' recreated and shown again.
+    Function Mapped(f As Form) As Boolean
+        Return GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd").GetMethod("ObjectFromHandle").Invoke(Nothing, {f.Handle}).Mapped
+    End Function
+
     Function Pixel(image As Image) As Color
         Return CType(image, Bitmap).GetPixel(0, 0)
     End Function
@@ -142,5 +148,45 @@ Public Class OptionsTests
             If saved Is Nothing Then key.DeleteValue(name) Else key.SetValue(name, saved)
             key.Close()
         End Try
+    End Sub
+End Class
+
+Public Class TrayTests
+    <Fact>
+    Public Sub ClosingHidesTheWindowToTheTray()
+        Using f = Shown()
+            f.Close()
+            Application.DoEvents()
+            Assert.False(f.Visible)
+            Assert.False(Mapped(f))
+            Assert.False(f.IsDisposed)
+            Assert.False(f.ShowInTaskbar)
+            Assert.True(f.NotifyIcon1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpenAndDoubleClickOnTheTrayIconBringTheWindowBack()
+        Using f = Shown()
+            f.Close()
+            f.ОткрытьToolStripMenuItem.PerformClick()
+            Application.DoEvents()
+            Assert.True(f.Visible)
+            Assert.True(f.ShowInTaskbar)
+            Assert.False(f.NotifyIcon1.Visible)
+            f.Close()
+            Raise(f.NotifyIcon1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+            Assert.True(f.Visible)
+            Assert.False(f.NotifyIcon1.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitClosesTheWindowAndTakesAwayTheTrayIcon()
+        Dim f = Shown()
+        f.ВыходToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Assert.True(f.IsDisposed)
+        Assert.False(f.NotifyIcon1.Visible)
     End Sub
 End Class
