@@ -190,3 +190,19 @@ Public Class TrayTests
         Assert.False(f.NotifyIcon1.Visible)
     End Sub
 End Class
+
+Public Class MouseTests
+    <Fact>
+    Public Sub ButtonsOnTheBodyDragTheWindowAndShowTheSystemMenu()
+        Using f = Shown()
+            Dim calls = NativeErrors(
+                Sub()
+                    Raise(f.Panel1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 150, 0))
+                    Raise(f.Panel1, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 10, 150, 0))
+                End Sub)
+            Assert.Contains("ReleaseCapture()", calls)
+            Assert.Contains(", 0xa1, 2, 0)", calls)
+            Assert.Contains($", 0, {Cursor.Position.X}, {Cursor.Position.Y}, 0, ", calls)
+        End Using
+    End Sub
+End Class
