@@ -29,8 +29,8 @@ Public Class Form1
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The tray icon is shown before hiding so there is always a way to bring the window back.
         ' ShowInTaskbar is set before Hide, since setting it recreates the window and would show it
-        ' again. e.Cancel keeps the form and the process alive.
-        If closedd = 0 Then
+        ' again. e.Cancel keeps the form and the process alive, except at logoff or shutdown.
+        If closedd = 0 And e.CloseReason <> CloseReason.WindowsShutDown Then
             NotifyIcon1.Visible = True
             Me.ShowInTaskbar = False
             Me.Hide()
@@ -92,8 +92,9 @@ Public Class Form1
         End If
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' The system menu is shown at the cursor, since the form shows no icon to open it
-            ' from.
-            Call TrackPopupMenu(GetSystemMenu(Me.Handle, 0), 0, Windows.Forms.Cursor.Position.X, Windows.Forms.Cursor.Position.Y, 0, Me.Handle, 0)
+            ' from. &H100 returns the chosen item, which is sent on as a system command (&H112).
+            Dim command As Integer = TrackPopupMenu(GetSystemMenu(Me.Handle, 0), &H100, Windows.Forms.Cursor.Position.X, Windows.Forms.Cursor.Position.Y, 0, Me.Handle, 0)
+            If command <> 0 Then Call SendMessage(Me.Handle, &H112, command, 0)
         End If
     End Sub
 
@@ -110,9 +111,11 @@ Public Class Form1
     ''' changes look after the first hover.
     ''' </summary>
     Private Sub PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = New Bitmap(Application.StartupPath & "/menu_image/IL1.png")
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+        PictureBox1.Image.Dispose()
         PictureBox1.Image = New Bitmap(Application.StartupPath & "/menu_image/IM1.png")
     End Sub
     Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
@@ -123,9 +126,11 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.MouseLeave
+        PictureBox2.Image.Dispose()
         PictureBox2.Image = New Bitmap(Application.StartupPath & "/menu_image/IL2.png")
     End Sub
     Private Sub PictureBox2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox2.MouseMove
+        PictureBox2.Image.Dispose()
         PictureBox2.Image = New Bitmap(Application.StartupPath & "/menu_image/IM2.png")
     End Sub
     Private Sub PictureBox3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox3.Click
@@ -137,9 +142,11 @@ Public Class Form1
     End Sub
 
     Private Sub PictureBox3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox3.MouseLeave
+        PictureBox3.Image.Dispose()
         PictureBox3.Image = New Bitmap(Application.StartupPath & "/menu_image/IL5.png")
     End Sub
     Private Sub PictureBox3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox3.MouseMove
+        PictureBox3.Image.Dispose()
         PictureBox3.Image = New Bitmap(Application.StartupPath & "/menu_image/IM5.png")
     End Sub
 
@@ -151,9 +158,11 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox4.MouseLeave
+        PictureBox4.Image.Dispose()
         PictureBox4.Image = New Bitmap(Application.StartupPath & "/menu_image/IL3.png")
     End Sub
     Private Sub PictureBox4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox4.MouseMove
+        PictureBox4.Image.Dispose()
         PictureBox4.Image = New Bitmap(Application.StartupPath & "/menu_image/IM3.png")
     End Sub
 
@@ -165,9 +174,11 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
+        PictureBox5.Image.Dispose()
         PictureBox5.Image = New Bitmap(Application.StartupPath & "/menu_image/IL4.png")
     End Sub
     Private Sub PictureBox5_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox5.MouseMove
+        PictureBox5.Image.Dispose()
         PictureBox5.Image = New Bitmap(Application.StartupPath & "/menu_image/IM4.png")
     End Sub
     
@@ -180,9 +191,11 @@ Public Class Form1
         End Try
     End Sub
     Private Sub PictureBox6_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox6.MouseLeave
+        PictureBox6.Image.Dispose()
         PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML1.png")
     End Sub
     Private Sub PictureBox6_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox6.MouseMove
+        PictureBox6.Image.Dispose()
         PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML.png")
     End Sub
 

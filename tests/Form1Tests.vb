@@ -162,6 +162,9 @@ Public Class TrayTests
             Assert.False(f.IsDisposed)
             Assert.False(f.ShowInTaskbar)
             Assert.True(f.NotifyIcon1.Visible)
+            Dim shutdown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+            Raise(f, "OnFormClosing", shutdown)
+            Assert.False(shutdown.Cancel)
         End Using
     End Sub
 
@@ -202,7 +205,7 @@ Public Class MouseTests
                 End Sub)
             Assert.Contains("ReleaseCapture()", calls)
             Assert.Contains(", 0xa1, 2, 0)", calls)
-            Assert.Contains($", 0, {Cursor.Position.X}, {Cursor.Position.Y}, 0, ", calls)
+            Assert.Contains($", 256, {Cursor.Position.X}, {Cursor.Position.Y}, 0, ", calls)
         End Using
     End Sub
 End Class
