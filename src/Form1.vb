@@ -4,7 +4,7 @@ Imports System.Windows.Forms.Application
 ''' really closes it.
 ''' </summary>
 Public Class Form1
-    Public Declare Auto Function DwmExtendFrameIntoClientArea Lib "dwmapi.dll" (ByVal hWnd As IntPtr, ByRef pMarinset As Rectangle) As Int32
+    Public Declare Auto Function DwmExtendFrameIntoClientArea Lib "dwmapi.dll" (ByVal hWnd As IntPtr, ByRef pMarInset As Rectangle) As Int32
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Sub ReleaseCapture Lib "user32" ()
     Private Declare Function GetSystemMenu Lib "user32" (ByVal hwnd As System.IntPtr, ByVal bRevert As Integer) As Integer
@@ -16,13 +16,13 @@ Public Class Form1
     ''' Read once when the form is created, so registry changes take effect only after a restart. A
     ''' missing key or value gives Nothing, which never equals 1, so the designer defaults stay.
     ''' </summary>
-    Dim readValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "cloud", Nothing)
-    Dim readValue1 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "noToolTip", Nothing)
-    Dim readValue2 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "Size", Nothing)
+    Dim cloudValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "cloud", Nothing)
+    Dim noToolTipValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "noToolTip", Nothing)
+    Dim sizeValue = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\velrivan\menu", "Size", Nothing)
     ''' <summary>
     ''' Stays 0 until Exit is chosen. While it is 0, every close request only hides the form.
     ''' </summary>
-    Dim closedd As String = 0
+    Dim exitChosen As Integer = 0
     Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
     End Sub
@@ -30,7 +30,7 @@ Public Class Form1
         ' The tray icon is shown before hiding so there is always a way to bring the window back.
         ' ShowInTaskbar is set before Hide, since setting it recreates the window and would show it
         ' again. e.Cancel keeps the form and the process alive, except at logoff or shutdown.
-        If closedd = 0 And e.CloseReason <> CloseReason.WindowsShutDown Then
+        If exitChosen = 0 And e.CloseReason <> CloseReason.WindowsShutDown Then
             NotifyIcon1.Visible = True
             Me.ShowInTaskbar = False
             Me.Hide()
@@ -48,10 +48,10 @@ Public Class Form1
         ' This box has no designer image, so it gets its first image here. The file must exist
         ' next to the executable.
         PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML1.png")
-        If readValue = 1 Then
+        If cloudValue = 1 Then
             Me.ToolTip1.IsBalloon = False
         End If
-        If readValue1 = 1 Then
+        If noToolTipValue = 1 Then
             Me.ToolTip1.SetToolTip(Me.PictureBox1, "")
             Me.ToolTip1.SetToolTip(Me.PictureBox2, "")
             Me.ToolTip1.SetToolTip(Me.PictureBox3, "")
@@ -61,17 +61,17 @@ Public Class Form1
         End If
         ' A height of 115 cuts off the lower image, which starts at y 94, and leaves only the icon
         ' row.
-        If readValue2 = 1 Then
+        If sizeValue = 1 Then
             Me.Height = 115
         End If
 
     End Sub
     Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
-        Dim b As Integer = 0
-        DwmIsCompositionEnabled(b)
+        Dim compositionEnabled As Integer = 0
+        DwmIsCompositionEnabled(compositionEnabled)
         ' With composition on, black pixels under the extended frame render as glass. Without it,
         ' glass is unavailable, so the panel falls back to transparent.
-        If b > 0 Then
+        If compositionEnabled > 0 Then
             ' Extended again on every paint because composition can be switched on or off while
             ' the window is open.
             Dim x As Rectangle = New Rectangle(0, 0, Panel1.Height, 0)
@@ -202,7 +202,7 @@ Public Class Form1
     Private Sub ВыходToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ВыходToolStripMenuItem.Click
         ' Must be set before Close, or FormClosing cancels the close. The tray icon is taken away
         ' first, so that the program can end.
-        closedd = 1
+        exitChosen = 1
         NotifyIcon1.Visible = False
         Me.Close()
     End Sub
