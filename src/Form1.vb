@@ -43,8 +43,7 @@ Public Class Form1
         ' Rectangle fields map to the MARGINS order: left, right, top, bottom. Width holds the top
         ' margin, and a value of the form height (183 or more) extends glass over the whole client
         ' area.
-        Dim x As Rectangle = New Rectangle(0, 0, sender.Height, 0)
-        DwmExtendFrameIntoClientArea(Handle, x)
+        DwmExtendFrameIntoClientArea(Handle, New Rectangle(0, 0, sender.Height, 0))
         ' This box has no designer image, so it gets its first image here. The file must exist
         ' next to the executable.
         PictureBox6.Image = New Bitmap(Application.StartupPath & "/menu_image/IML1.png")
@@ -74,8 +73,7 @@ Public Class Form1
         If compositionEnabled > 0 Then
             ' Extended again on every paint because composition can be switched on or off while
             ' the window is open.
-            Dim x As Rectangle = New Rectangle(0, 0, Panel1.Height, 0)
-            DwmExtendFrameIntoClientArea(Handle, x)
+            DwmExtendFrameIntoClientArea(Handle, New Rectangle(0, 0, Panel1.Height, 0))
             Panel1.BackColor = Color.Black
         Else
             Panel1.BackColor = Color.Transparent
