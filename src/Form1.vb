@@ -100,8 +100,7 @@ Public Class Form1
         Try
             Process.Start(Application.StartupPath & "\madly калькулятор aero.exe")
         Catch ex As Exception
-            ' 64 is the same Information style the other buttons use.
-            MsgBox("Не найден файл madly калькулятор aero.exe", 64)
+            MsgBox("Не найден файл madly калькулятор aero.exe", MsgBoxStyle.Information)
         End Try
     End Sub
     ''' <summary>
